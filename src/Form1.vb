@@ -234,7 +234,7 @@ Public Class Form1
         ' Images come from the img folder beside the executable, and a missing file makes the
         ' Bitmap constructor throw.
         imgpath = Application.StartupPath & "\img\" & myPlacedObject.ImageFile
-        bmp = New Bitmap(imgpath)
+        bmp = New Bitmap(imgpath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         previewBox.Image = bmp
     End Sub
 
