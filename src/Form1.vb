@@ -581,7 +581,7 @@ Public Class Form1
                 ' -122.5 gives hi = -122 and fraction -0.5, shown as "W122 30.0000".
                 hiValue = CInt(Fix(lonValue))
                 lonValue = lonValue - hiValue
-                If lonValue < 0 Then
+                If lonValue < 0 OrElse hiValue < 0 Then
                     lonValue = -lonValue
                     If hiValue < 0 Then hiValue = -hiValue
                     Me.longitude.Text = "W" & CStr(hiValue)
@@ -611,7 +611,7 @@ Public Class Form1
                 latValue = latValue * 90 / 10001750
                 hiValue = CInt(Fix(latValue))
                 latValue = latValue - hiValue
-                If latValue < 0 Then
+                If latValue < 0 OrElse hiValue < 0 Then
                     latValue = -latValue
                     If hiValue < 0 Then hiValue = -hiValue
                     Me.latitude.Text = "S" & CStr(hiValue)
