@@ -62,6 +62,7 @@ Partial Class Form1
     Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem13 As System.Windows.Forms.MenuItem
     Friend WithEvents SaveBGLFileDialog2 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label16 As System.Windows.Forms.Label
@@ -124,6 +125,7 @@ Partial Class Form1
         Me.MenuItem8 = New System.Windows.Forms.MenuItem
         Me.MenuItem9 = New System.Windows.Forms.MenuItem
         Me.MenuItem6 = New System.Windows.Forms.MenuItem
+        Me.MenuItem13 = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.MenuItem7 = New System.Windows.Forms.MenuItem
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
@@ -474,7 +476,7 @@ Partial Class Form1
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem2})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem13, Me.MenuItem2})
         '
         'MenuItem1
         '
@@ -527,9 +529,14 @@ Partial Class Form1
         Me.MenuItem6.Shortcut = System.Windows.Forms.Shortcut.CtrlQ
         Me.MenuItem6.Text = "Quit"
         '
+        'MenuItem13
+        '
+        Me.MenuItem13.Index = 1
+        Me.MenuItem13.Text = "Scenery Library..."
+        '
         'MenuItem2
         '
-        Me.MenuItem2.Index = 1
+        Me.MenuItem2.Index = 2
         Me.MenuItem2.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem7})
         Me.MenuItem2.Text = "Help"
         '

@@ -825,7 +825,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
         sceneryLibForm = New SceneryLibraryForm
         Call sceneryLibForm.InitForm()
         sceneryLibForm.Show()
