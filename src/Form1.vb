@@ -281,7 +281,7 @@ Public Class Form1
         End If
 
         ' Start the child process
-        bglComp = Chr(34) & Application.StartupPath & "\BGLComp.exe" & Chr(34)
+        bglComp = Application.StartupPath & "\BGLComp.exe"
         ' The quotes keep paths with spaces as one argument.
         arguments = Chr(34) & inFilePath & Chr(34)
         compProcess = Diagnostics.Process.Start(bglComp, arguments)
