@@ -21,7 +21,7 @@ Public Class Tools
 
             validatingReader.Schemas.Add(nSpace, xsdFile)
             ' With no resolver, external resources referenced from the document are not fetched.
-            validatingReader.XmlResolver = Nothing
+            xmlTextReader.XmlResolver = Nothing
 
             xmlDoc.Load(validatingReader)
 
@@ -64,7 +64,7 @@ Public Class Tools
             outParent.AppendChild(owner.ImportNode(node, True))
         Else
             For Each attr As XmlAttribute In node.Attributes
-                outAttr = outNode.Attributes.Item(attr.Name)
+                outAttr = outNode.Attributes.ItemOf(attr.Name)
                 If outAttr Is Nothing Then
                     outNode.Attributes.Append(NewAttribute(outNode.OwnerDocument, attr.Name, attr.Value))
                 Else
@@ -74,7 +74,7 @@ Public Class Tools
             For Each child As XmlNode In node.ChildNodes
                 keyAttr = child.Name & "ID"
                 ' A child without an ID attribute matches the first same-named element.
-                MergeNode(owner, outNode, child, child.Attributes.Item(keyAttr))
+                MergeNode(owner, outNode, child, child.Attributes.ItemOf(keyAttr))
             Next
         End If
 
