@@ -106,7 +106,7 @@ Public Class PlacementTests
 
             Assert.Empty(Answer(Sub() f.MenuItem4.PerformClick(), path))
             Assert.Equal(New String() {"N47 39.6180", "S1"}, Lats(f))
-            Assert.Equal(New String() {"Control Tower", "Fuel Truck"}, f.placedList.Items.Cast(Of Object).Select(Function(p) p.ToString()).ToArray())
+            Assert.Equal(New String() {"Control Tower", "Fuel Truck"}, Names(f.placedList.Items))
             Assert.Equal(1, f.placedList.SelectedIndex)
             Assert.Equal(1, f.altMode.SelectedIndex)
 

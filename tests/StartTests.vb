@@ -1,9 +1,5 @@
 Public Class StartTests
 
-    Private Shared Function Names(ByVal items As IList) As String()
-        Return items.Cast(Of Object).Select(Function(x) x.ToString()).ToArray()
-    End Function
-
     <Fact>
     Public Sub StartLoadsLibraryAndFirstPreview()
         Using f = ShowForm1()

@@ -70,6 +70,10 @@ Module Ui
         Loop
     End Sub
 
+    Function Names(ByVal items As IList) As String()
+        Return items.Cast(Of Object).Select(Function(x) x.ToString()).ToArray()
+    End Function
+
     Function TempFolder() As String
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "op-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(path)
