@@ -22,10 +22,12 @@ Public Class SceneryLibraryForm
         Label1.Text = SimInfo.InstalledPath & "\scenery.cfg"
 
         Dim strLine As String
-        Dim objStreamReader As New System.IO.StreamReader(Label1.Text)
+        Dim objStreamReader As System.IO.StreamReader = Nothing
         Dim objNewArea As SceneryArea = Nothing
 
         Try
+            ' Opened inside the Try, so a missing or unreadable file shows the message below.
+            objStreamReader = New System.IO.StreamReader(Label1.Text)
             CheckedListBox1.Items.Clear()
             Do
                 strLine = objStreamReader.ReadLine
@@ -79,7 +81,7 @@ Public Class SceneryLibraryForm
         Catch
             MsgBox("error reading Scenery.cfg file")
         Finally
-            objStreamReader.Close()
+            If Not IsNothing(objStreamReader) Then objStreamReader.Close()
         End Try
     End Sub
 
@@ -95,20 +97,26 @@ Public Class SceneryLibraryForm
     End Sub
 
     ''' <summary>
-    ''' Swaps the selected area with the one above and shifts both priorities by one. With 7 above
-    ''' and 6 selected, they become 6 and 7, so the values trade places along with the items.
+    ''' Swaps the selected area with the one above, and the two trade their priorities and check
+    ''' marks. With 10 above and 3 selected, the moved area takes 10 and the other 3.
     ''' </summary>
     Private Sub upBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles upBtn.Click
         If Me.CheckedListBox1.SelectedIndex > 0 Then
             Dim objTopArea As SceneryArea = Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex - 1)
-            objTopArea.Priority = objTopArea.Priority - 1
+            Dim topPriority As Integer = objTopArea.Priority
+            Dim topChecked As Boolean = Me.CheckedListBox1.GetItemChecked(Me.CheckedListBox1.SelectedIndex - 1)
             Dim objBtmArea As SceneryArea = Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex)
-            objBtmArea.Priority = objBtmArea.Priority + 1
+            Dim btmChecked As Boolean = Me.CheckedListBox1.GetItemChecked(Me.CheckedListBox1.SelectedIndex)
+            objTopArea.Priority = objBtmArea.Priority
+            objBtmArea.Priority = topPriority
 
             ' Reassigning the items makes the list redraw them, so the new priorities appear in
             ' the text.
             Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex - 1) = Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex)
             Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex) = objTopArea
+            ' The list may keep a check mark at its position, so the marks are set to follow the items.
+            Me.CheckedListBox1.SetItemChecked(Me.CheckedListBox1.SelectedIndex - 1, btmChecked)
+            Me.CheckedListBox1.SetItemChecked(Me.CheckedListBox1.SelectedIndex, topChecked)
 
             ' Keeps the selection on the item that moved.
             Me.CheckedListBox1.SelectedIndex = Me.CheckedListBox1.SelectedIndex - 1
@@ -121,12 +129,17 @@ Public Class SceneryLibraryForm
     Private Sub downBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles downBtn.Click
         If Me.CheckedListBox1.SelectedIndex >= 0 AndAlso Me.CheckedListBox1.SelectedIndex < Me.CheckedListBox1.Items.Count - 1 Then
             Dim objTopArea As SceneryArea = Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex + 1)
-            objTopArea.Priority = objTopArea.Priority + 1
+            Dim topPriority As Integer = objTopArea.Priority
+            Dim topChecked As Boolean = Me.CheckedListBox1.GetItemChecked(Me.CheckedListBox1.SelectedIndex + 1)
             Dim objBtmArea As SceneryArea = Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex)
-            objBtmArea.Priority = objBtmArea.Priority - 1
+            Dim btmChecked As Boolean = Me.CheckedListBox1.GetItemChecked(Me.CheckedListBox1.SelectedIndex)
+            objTopArea.Priority = objBtmArea.Priority
+            objBtmArea.Priority = topPriority
 
             Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex + 1) = Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex)
             Me.CheckedListBox1.Items(Me.CheckedListBox1.SelectedIndex) = objTopArea
+            Me.CheckedListBox1.SetItemChecked(Me.CheckedListBox1.SelectedIndex + 1, btmChecked)
+            Me.CheckedListBox1.SetItemChecked(Me.CheckedListBox1.SelectedIndex, topChecked)
 
             Me.CheckedListBox1.SelectedIndex = Me.CheckedListBox1.SelectedIndex + 1
         End If
