@@ -45,21 +45,25 @@ Public Class Tools
     ''' <summary>
     ''' Finds the child of outParent with the same name and, when nameAttr is given, a matching
     ''' "&lt;Name&gt;ID" attribute. If none is found, the node is deep-copied in. Otherwise its
-    ''' attributes overwrite or extend the found node's, and its children are merged recursively.
+    ''' attributes overwrite or extend the found node's, and its child elements are merged
+    ''' recursively.
     ''' </summary>
     Private Shared Sub MergeNode(ByRef owner As XmlDocument, ByRef outParent As XmlNode, ByRef node As XmlNode, ByRef nameAttr As XmlAttribute)
 
-        Dim keyAttr As String = node.Name & "ID"
+        Dim keyAttr As String = node.LocalName & "ID"
         Dim filter As String = ""
 
         Dim nsmgr As XmlNamespaceManager = New XmlNamespaceManager(owner.NameTable)
         ' Binds a prefix to the node's namespace so the XPath matches namespaced element names.
         nsmgr.AddNamespace("zzz", node.NamespaceURI)
         If Not (nameAttr Is Nothing) Then
-            filter = "[@" & keyAttr & "='" & nameAttr.Value & "']"
+            ' XPath has no escapes: a value holding an apostrophe is quoted with double quotes.
+            Dim quote As String = If(nameAttr.Value.Contains("'"), """", "'")
+            filter = "[@" & keyAttr & "=" & quote & nameAttr.Value & quote & "]"
         End If
         Dim outAttr As XmlAttribute
-        Dim outNode As XmlNode = outParent.SelectSingleNode("zzz:" & node.Name & filter, nsmgr)
+        ' The local name goes with zzz, since a prefix of the node's own would make two.
+        Dim outNode As XmlNode = outParent.SelectSingleNode("zzz:" & node.LocalName & filter, nsmgr)
         If outNode Is Nothing Then
             outParent.AppendChild(owner.ImportNode(node, True))
         Else
@@ -72,9 +76,10 @@ Public Class Tools
                 End If
             Next
             For Each child As XmlNode In node.ChildNodes
-                keyAttr = child.Name & "ID"
-                ' A child without an ID attribute matches the first same-named element.
-                MergeNode(owner, outNode, child, child.Attributes.ItemOf(keyAttr))
+                keyAttr = child.LocalName & "ID"
+                ' A child without an ID attribute matches the first same-named element. Text and
+                ' comments have no attributes and are not merged.
+                If child.NodeType = XmlNodeType.Element Then MergeNode(owner, outNode, child, child.Attributes.ItemOf(keyAttr))
             Next
         End If
 

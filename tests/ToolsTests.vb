@@ -19,6 +19,15 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub MergeRootPassesOverCommentsAndTakesPrefixedNames()
+        Dim outDoc = Doc("<?xml version=""1.0""?><lib xmlns:p=""urn:p""><p:cat catID=""a"" v=""1""/><p:cat catID=""b"" v=""1""/></lib>")
+        Dim mergeDoc = Doc("<?xml version=""1.0""?><lib xmlns:p=""urn:p""><!-- c --><p:cat catID=""b"" v=""2""/><p:note>text</p:note></lib>")
+        Tools.MergeRoot(outDoc, mergeDoc)
+        Assert.Equal("<lib xmlns:p=""urn:p""><p:cat catID=""a"" v=""1"" /><p:cat catID=""b"" v=""2"" /><p:note>text</p:note></lib>",
+                     outDoc.DocumentElement.OuterXml)
+    End Sub
+
+    <Fact>
     Public Sub LoadValidXmlChecksTheSchema()
         Dim folder As String = TempFolder()
         Dim xsd As String = IO.Path.Combine(folder, "s.xsd")
