@@ -545,16 +545,16 @@ Public Class Form1
             If fsInterface.FSUIPC_Get(altLoToken, loValue) Then
                 fsInterface.FSUIPC_Get(altHiToken, hiValue)
                 fsInterface.FSUIPC_Get(groundAltToken, groundAlt)
-                ' The position value has a signed whole part (hi) and a fraction of 2^32 (lo), and
-                ' the ground value is divided by 256. Example: lo = 1073741824 (0.25), hi = 150
-                ' and groundAlt = 12800 (50) give 150.25 - 50 = 100.25.
-                altFt = loValue / 4294967296.0 + hiValue - groundAlt / 256
+                ' The position value has a signed whole part (hi) and a fraction of 2^32 (lo, read
+                ' unsigned), and the ground value is divided by 256. Example: lo = 1073741824
+                ' (0.25), hi = 150 and groundAlt = 12800 (50) give 150.25 - 50 = 100.25.
+                altFt = (loValue And &HFFFFFFFFL) / 4294967296.0 + hiValue - groundAlt / 256
 
                 If getAltitudeCheck.Checked Then
-                    ' With the second mode (MSL), the box shows groundAlt / 256 alone instead of
-                    ' the difference above.
+                    ' With the second mode (MSL), the ground is added back, so the box shows the
+                    ' height above sea level (150.25 in the example).
                     If altMode.SelectedIndex = 1 Then
-                        altFt = groundAlt / 256
+                        altFt = altFt + groundAlt / 256
                         alt.Text = altFt.ToString("F2")
                     Else
                         alt.Text = altFt.ToString("F2")

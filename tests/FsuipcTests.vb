@@ -34,10 +34,11 @@ Public Class FsuipcTests
             Assert.Equal("270", f.heading.Text)
             Assert.Equal("100.25", f.alt.Text)
 
-            ' A changed file shows on the next tick; MSL mode shows the ground, unchecked boxes stay.
-            Sim("0564=-5000875", "0580=1073741824", "0574=150", "0020=12800")
+            ' A changed file shows on the next tick; MSL mode shows the height above sea level, with
+            ' a fraction of 0.75 (its low part past 2^31), and unchecked boxes stay.
+            Sim("0564=-5000875", "0580=1073741824", "0574=150", "0570=-1073741824", "0020=12800")
             f.altMode.SelectedIndex = 1
-            Pump(Function() f.alt.Text = "50.00")
+            Pump(Function() f.alt.Text = "150.75")
             Assert.Equal("S45 0.0000", f.latitude.Text)
             Assert.Equal("90", f.heading.Text)
             f.getAltitudeCheck.Checked = False
@@ -46,7 +47,7 @@ Public Class FsuipcTests
             Pump(Function() f.latitude.Text = "N45 0.0000")
             Assert.Equal("N45 0.0000", f.latitude.Text)
             Assert.Equal("90", f.heading.Text)
-            Assert.Equal("50.00", f.alt.Text)
+            Assert.Equal("150.75", f.alt.Text)
 
             ' Switch To Flight Sim only brings the simulator forward after Add.
             f.switchToFSCheck.Checked = True
