@@ -700,7 +700,9 @@ Public Class Form1
             xmlDOM.Load(fName)
         Catch ex As Exception
             loadErr = ex
-            ' xml failed to load
+            ' xml failed to load. Clearing saved makes the next save ask for a path rather than
+            ' overwrite the file that could not be read.
+            saved = False
             MessageBox.Show("Error Loading File")
             Return
         End Try
