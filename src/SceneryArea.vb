@@ -59,7 +59,7 @@ Public Class SceneryArea
     ''' <summary>
     ''' Set from the "Required" line of the area's section.
     ''' </summary>
-    Public Property IsReuqired() As Boolean
+    Public Property IsRequired() As Boolean
         Get
             Return mRequired
         End Get

@@ -61,7 +61,7 @@ Public Class SceneryLibraryForm
                         End If
                     ElseIf strLine.IndexOf("Required") >= 0 Then
                         If Not IsNothing(objNewArea) Then
-                            objNewArea.IsReuqired = (strLine.Split("=")(1) = "TRUE")
+                            objNewArea.IsRequired = (strLine.Split("=")(1) = "TRUE")
                         End If
                     ElseIf strLine.IndexOf("Layer") >= 0 Then
                         If Not IsNothing(objNewArea) Then
