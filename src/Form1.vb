@@ -156,7 +156,7 @@ Public Class Form1
         ' Iterate through the objects library tree and fill object placements
         catNodes = objLibDOM.DocumentElement.ChildNodes
 
-        For c = 0 To CLng(catNodes.Count - 1)
+        For c = 0 To catNodes.Count - 1
             ' Category stores position c, which equals the item's index in categoriesCombo because
             ' both are filled in the same order. Both SelectedIndexChanged handlers rely on that
             ' match.
@@ -166,7 +166,7 @@ Public Class Form1
 
             Dim styleNodes As Xml.XmlNodeList = catNode.ChildNodes
 
-            For i = 0 To CLng(styleNodes.Count - 1)
+            For i = 0 To styleNodes.Count - 1
                 ' vPlacedObjectLib has indexes 0 to 50000, so stopping at 50000 keeps writes in
                 ' bounds.
                 If numOfLibObjects >= 50000 Then
@@ -313,7 +313,7 @@ Public Class Form1
         writer.WriteLine("<!-- Object Placer... -->")
         writer.WriteLine()
 
-        For i = 0 To CLng(placedList.Items.Count - 1)
+        For i = 0 To placedList.Items.Count - 1
 
             p = CType(placedList.Items(CInt(i)), ObjectPlacer.ObjPlacement)
 
@@ -402,7 +402,7 @@ Public Class Form1
         ' In case we deleted the last item, set the selection to the last
         ' item in the list. This to assure something is always selected unless
         ' the list is empty.
-        If n > CInt(placedList.Items.Count - 1) Then
+        If n > placedList.Items.Count - 1 Then
             ' Example: deleting index 2 of 3 moves the selection to 1. An emptied list gives -1,
             ' which clears it.
             n = placedList.Items.Count - 1
@@ -438,8 +438,6 @@ Public Class Form1
         placedList.Items.Insert(n, p)
         placedList.SelectedIndex = n
         dirty = True
-        Return
-
     End Sub
 
     Private Sub placedList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles placedList.SelectedIndexChanged
@@ -685,12 +683,8 @@ Public Class Form1
         Dim i As Integer
         Dim objErrs As Boolean = False
         Dim placementNode As Xml.XmlNode
-        Dim loadErr As Exception
         Dim pObj As ObjectPlacer.ObjPlacement
         Dim styleNode As Xml.XmlNode
-        Dim placements As String()
-        Dim placementDelimiters As Char()
-        Dim placeDel As String
         Dim placeName As String
 
         ' No external DTD or entity is fetched. DoOpen has already cleared the list, so a failed
@@ -699,7 +693,6 @@ Public Class Form1
         Try
             xmlDOM.Load(fName)
         Catch ex As Exception
-            loadErr = ex
             ' xml failed to load. Clearing saved makes the next save ask for a path rather than
             ' overwrite the file that could not be read.
             saved = False
@@ -710,10 +703,6 @@ Public Class Form1
         For Each placementNode In xmlDOM.DocumentElement.ChildNodes
             If placementNode.Name = "SceneryObject" Then
                 ' Read and create the placement structure
-                placeDel = " "
-                placementDelimiters = placeDel.ToCharArray
-                placements = Nothing
-
                 pObj = New ObjPlacement
                 ' Each SceneryObject must carry all these attributes. A missing one throws here,
                 ' outside the Try.
